@@ -1,7 +1,4 @@
-Imports System.Collections.Generic
-Imports System.Diagnostics
 Imports System.IO
-Imports System.Linq
 Imports System.Windows.Forms
 Imports Xunit
 
