@@ -6,6 +6,10 @@ Public Class frmSelectCom
     ''' </summary>
     Dim iDelay As Integer = 40
 
+    ''' <summary>
+    ''' The reply read so far; it may arrive over several ticks.
+    ''' </summary>
+    Dim sBuf As String = ""
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Try
@@ -27,6 +31,7 @@ Public Class frmSelectCom
             timRece.Start()
             ' Resets the countdown so another OK press waits the full 20 seconds.
             iDelay = 40
+            sBuf = ""
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Info")
@@ -57,7 +62,6 @@ Public Class frmSelectCom
     Private Sub timRece_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timRece.Tick
         Dim s As String
         Dim btArr() As Byte
-        Dim sBuf As String
 
         Try
             ' Stopping first keeps ticks from stacking while this runs or a dialog is open; it
@@ -70,7 +74,7 @@ Public Class frmSelectCom
             s = System.Text.Encoding.ASCII.GetString(btArr, 0, 1)
 
             If COM.BytesToRead > 0 Then
-                sBuf = COM.ReadExisting()
+                sBuf &= COM.ReadExisting()
                 sBuf = sBuf.Replace(s, "").Replace(vbCrLf, "")
 
                 ' Checked in this order, so a reply naming several models opens the first match.

@@ -102,9 +102,12 @@ Public Class frmSelectComTests
         Assert.Empty(StopDevice())
     End Sub
 
-    <Fact>
-    Public Sub Reply_TS100_OpensTS100WindowAt1200WithCleanVersion()
-        Dim f As TS100_50.frmMain = Assert.IsType(Of TS100_50.frmMain)(Connect("TS100\0 V2.5", 5))
+    ' The second reply arrives in two parts a second apart, so over several timer ticks.
+    <Theory>
+    <InlineData("TS100\0 V2.5")>
+    <InlineData("TS1|00\0 V2.5")>
+    Public Sub Reply_TS100_OpensTS100WindowAt1200WithCleanVersion(ByVal reply As String)
+        Dim f As TS100_50.frmMain = Assert.IsType(Of TS100_50.frmMain)(Connect(reply, 5))
         StopDevice()
         Assert.Equal(Port, f.PortName)
         Assert.Equal(1200, f.BaudRate)
