@@ -60,22 +60,15 @@ Public Class frmSelectCom
 
    
     Private Sub timRece_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timRece.Tick
-        Dim s As String
-        Dim btArr() As Byte
-
         Try
             ' Stopping first keeps ticks from stacking while this runs or a dialog is open; it
             ' restarts only at the end, so an exception leaves polling stopped.
             timRece.Stop()
-            ReDim btArr(1)
-            btArr(0) = 0
-            ' s is a one-character string holding a NUL byte, stripped from the reply before
-            ' matching.
-            s = System.Text.Encoding.ASCII.GetString(btArr, 0, 1)
 
             If COM.BytesToRead > 0 Then
                 sBuf &= COM.ReadExisting()
-                sBuf = sBuf.Replace(s, "").Replace(vbCrLf, "")
+                ' NUL bytes and CR LF pairs are stripped from the reply before matching.
+                sBuf = sBuf.Replace(vbNullChar, "").Replace(vbCrLf, "")
 
                 ' Checked in this order, so a reply naming several models opens the first match.
                 If sBuf.IndexOf("TS100") >= 0 Then
